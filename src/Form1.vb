@@ -64,9 +64,9 @@ Public Class Form1
             ' its "renamed to" entry is still added. If root has no subfolders this line never
             ' runs, and errors in the file loop go to the caller.
             On Error Resume Next
-            arr = f.Split("\"c)
-            ' sName is the bare name after the last "\". The checks below always test this value,
-            ' even after f has changed.
+            arr = f.Split(Path.DirectorySeparatorChar)
+            ' sName is the bare name after the last directory separator. The checks below always
+            ' test this value, even after f has changed.
             sName = arr(arr.Length - 1)
             'checks character lenght > 128 ----------------------------------------------------------------
             If sName.ToString.Length >= 128 Then
@@ -279,7 +279,7 @@ Public Class Form1
         ' Files of a folder are handled only after all its subfolders have been processed. Top
         ' level only, since the recursion above reaches the subfolders.
         For Each file In My.Computer.FileSystem.GetFiles(root, FileIO.SearchOption.SearchTopLevelOnly)
-            arr = file.Split("\"c)
+            arr = file.Split(Path.DirectorySeparatorChar)
             sName = arr(arr.Length - 1)
             'check file name length------------------------------------------------------------------------
             If sName.ToString.Length >= 128 Then
@@ -496,7 +496,7 @@ Public Class Form1
                 newName = sName.Remove(0, 1)
                 ' Re-reads the name from the current path, so the log shows it after the
                 ' replacements above. newName is still built from the name as first read.
-                arr = file.Split("\"c)
+                arr = file.Split(Path.DirectorySeparatorChar)
                 sName = arr(arr.Length - 1)
                 newPath = ""
                 For i = 0 To arr.Length - 2
