@@ -59,14 +59,12 @@ Public Class Form1
         Dim newName
         Dim newPath As String
         For Each f In My.Computer.FileSystem.GetDirectories(root)
-            ' Once this runs, every runtime error for the rest of this call, the file loop
-            ' included, skips to the next statement. A move that fails is then not reported and
-            ' its "renamed to" entry is still added. If root has no subfolders this line never
-            ' runs, and errors in the file loop go to the caller.
-            On Error Resume Next
+            ' A move that fails goes to FolderNotRenamed, which logs the error in place of the
+            ' "renamed to" entry and skips the remaining checks and the contents of this folder.
+            On Error GoTo FolderNotRenamed
             arr = f.Split(Path.DirectorySeparatorChar)
-            ' sName is the bare name after the last directory separator. The checks below always
-            ' test this value, even after f has changed.
+            ' sName is the bare name after the last directory separator. The checks below test
+            ' this value, even after f has changed; only a new name from Dialog1 replaces it.
             sName = arr(arr.Length - 1)
             'checks character lenght > 128 ----------------------------------------------------------------
             If sName.ToString.Length >= 128 Then
@@ -90,6 +88,8 @@ Public Class Form1
                 ' Moving to a new name in the same parent renames the folder in place.
                 fso.MoveFolder(f, folders)
                 ListBox1.Items.Add("folder " & sName & " renamed to " & Dialog1.TextBox1.Text)
+                f = folders
+                sName = Dialog1.TextBox1.Text
                 ListBox1.Items.Add(" ")
                 ListBox1.Items.Add("---------------")
                 ListBox1.Items.Add(" ")
@@ -105,8 +105,8 @@ Public Class Form1
                 fso.MoveFolder(f, f.Replace("""", "_"))
                 ' Keeps f equal to the path now on disk, so the next check moves from the right
                 ' source and the recursive call below goes into the renamed folder. Each check
-                ' tests sName, the name as first read, while the replacement is made on the whole
-                ' path in f.
+                ' tests sName, the name before these replacements, while the replacement is made
+                ' on the whole path in f.
                 f = f.Replace("""", "_")
                 ListBox1.Items.Add("folder " & sName & " renamed to " & f)
                 ListBox1.Items.Add(" ")
@@ -262,8 +262,9 @@ Public Class Form1
             If x.Length - 1 > 0 Then
                 ListBox1.Items.Add("folder " & sName & " contains invalid character """"")
 
-                fso.MoveFolder(f, f.Replace(".", "_"))
-                f = f.Replace(".", "_")
+                ' Only the folder's own name is changed; a dot in the picked folder's path stays.
+                fso.MoveFolder(f, Path.Combine(Path.GetDirectoryName(f), Path.GetFileName(f).Replace(".", "_")))
+                f = Path.Combine(Path.GetDirectoryName(f), Path.GetFileName(f).Replace(".", "_"))
                 ListBox1.Items.Add("folder " & sName & " renamed to " & f)
                 ListBox1.Items.Add(" ")
                 ListBox1.Items.Add("---------------")
@@ -271,14 +272,22 @@ Public Class Form1
             End If
             ' Recursion comes after all renames of this folder, so it walks the folder under its
             ' final path. ChDir changes the process-wide current directory, and it is not restored
-            ' when the call returns.
+            ' when the call returns. Errors from here on skip to the next statement.
+            On Error Resume Next
             ChDir(f)
             TraverseFolder(f)
+            GoTo FolderChecked
+FolderNotRenamed:
+            ListBox1.Items.Add("folder " & sName & " could not be renamed: " & Err.Description)
+            Resume FolderChecked
+FolderChecked:
         Next
 
         ' Files of a folder are handled only after all its subfolders have been processed. Top
         ' level only, since the recursion above reaches the subfolders.
         For Each file In My.Computer.FileSystem.GetFiles(root, FileIO.SearchOption.SearchTopLevelOnly)
+            ' As for folders, a move that fails is logged and skips the remaining checks of this file.
+            On Error GoTo FileNotRenamed
             arr = file.Split(Path.DirectorySeparatorChar)
             sName = arr(arr.Length - 1)
             'check file name length------------------------------------------------------------------------
@@ -297,6 +306,8 @@ Public Class Form1
                 fname = Replace(fname, "\\", "\")
                 fso.MoveFile(file, fname)
                 ListBox1.Items.Add("file " & sName & " renamed to " & Dialog1.TextBox1.Text)
+                file = fname
+                sName = Dialog1.TextBox1.Text
                 ListBox1.Items.Add(" ")
                 ListBox1.Items.Add("---------------")
                 ListBox1.Items.Add(" ")
@@ -305,8 +316,8 @@ Public Class Form1
             ''---SINGLE QUOTE-------------------------------------------------------------------------------
             x = Split(sName, """", , CompareMethod.Binary)
 
-            ' As for folders, sName stays the original name while file follows the current path on
-            ' disk.
+            ' As for folders, sName stays the name before these replacements while file follows the
+            ' current path on disk.
             If x.Length - 1 > 0 Then
                 ListBox1.Items.Add("file " & sName & " contains invalid character ""'""")
 
@@ -491,11 +502,11 @@ Public Class Form1
             End If
             ''--- file starts with "."----------------------------------------------------------------------
             If sName.Chars(0) = "." Then
-                ' Tests the name as first read. Only one leading character is dropped, so
-                ' ".config" becomes "config".
-                newName = sName.Remove(0, 1)
-                ' Re-reads the name from the current path, so the log shows it after the
-                ' replacements above. newName is still built from the name as first read.
+                ' Tests the name before the replacements above. Only one leading character is
+                ' dropped, so ".config" becomes "config".
+                newName = Path.GetFileName(file).Remove(0, 1)
+                ' Re-reads the name from the current path, so the log and newName show it after
+                ' the replacements above.
                 arr = file.Split(Path.DirectorySeparatorChar)
                 sName = arr(arr.Length - 1)
                 newPath = ""
@@ -515,6 +526,11 @@ Public Class Form1
                 ListBox1.Items.Add("---------------")
                 ListBox1.Items.Add(" ")
             End If
+            GoTo FileChecked
+FileNotRenamed:
+            ListBox1.Items.Add("file " & sName & " could not be renamed: " & Err.Description)
+            Resume FileChecked
+FileChecked:
         Next
 
     End Sub
@@ -535,10 +551,9 @@ Public Class Form1
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        FolderBrowserDialog1.ShowDialog()
+        If FolderBrowserDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
         TextBox1.Text = FolderBrowserDialog1.SelectedPath
-        ' Start is disabled in the designer and enabled here. The dialog result is not checked, so
-        ' Cancel still copies SelectedPath and enables Start.
+        ' Start is disabled in the designer and enabled here, once a folder has been picked.
         Button1.Enabled = True
     End Sub
 

@@ -3,13 +3,14 @@
 
 ' Each test runs the main window as the program makes it (My.Forms.Form1) in a temp folder that
 ' stands in for the machine: Form1_Load reads C:\ and c:\, which MONO_IOMAP=all finds as the
-' folders "C:" and "c:" in the current directory. No path here holds a character that Start renames.
+' folders "C:" and "c:" in the current directory. The picked folder's name holds a dot, which Start
+' does not rename; no other path here holds a character that Start renames.
 Public Class Form1Tests
     Implements IDisposable
 
     Private ReadOnly startDirectory As String = Directory.GetCurrentDirectory()
     Private ReadOnly machine As String = Path.Combine(Path.GetTempPath(), "wa1" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly tree As String = Path.Combine(machine, "tree")
+    Private ReadOnly tree As String = Path.Combine(machine, "picked.tree")
     Private ReadOnly form As Global.WindowsApplication1.Form1 = Global.WindowsApplication1.My.MyProject.Forms.Form1
 
     Public Sub New()
@@ -35,12 +36,29 @@ Public Class Form1Tests
     End Function
 
     <Fact>
-    Public Sub WindowOpensWithItsResourcesAndStartDisabled()
+    Public Sub WindowOpensWithItsResourcesAndStartDisabledUntilAFolderIsPicked()
         Assert.Equal("Share Point File Renamer", form.Text)
         ' The blank placeholder icon is white; the default icon is grey.
         Assert.Equal(System.Drawing.Color.White.ToArgb(), form.Icon.ToBitmap().GetPixel(8, 8).ToArgb())
         Assert.Equal(New System.Drawing.Size(150, 50), form.PictureBox1.Image.Size)
         Assert.StartsWith("Pick a folder with ""..."" and press Start.", form.RichTextBox1.Text)
+        Assert.False(form.Button1.Enabled)
+
+        ' The folder browser is cancelled as soon as it is shown.
+        Dim cancel As EventHandler =
+            Sub()
+                For Each open In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form)().ToList()
+                    If open IsNot form Then open.Close()
+                Next
+            End Sub
+        form.Show()
+        AddHandler System.Windows.Forms.Application.Idle, cancel
+        Try
+            form.Button2.PerformClick()
+        Finally
+            RemoveHandler System.Windows.Forms.Application.Idle, cancel
+        End Try
+        Assert.Equal("", form.TextBox1.Text)
         Assert.False(form.Button1.Enabled)
     End Sub
 
@@ -88,42 +106,51 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub LongNameIsAskedForAnewInDialog1()
-        Dim longName = New String("n"c, 126) & ".txt"
-        File.WriteAllText(Path.Combine(tree, longName), "")
+    Public Sub LongNamesAreAskedForAnewInDialog1()
+        ' The folder is walked, and the file checked, under the names given in Dialog1.
+        Dim longFolder = New String("d"c, 128)
+        Dim longName = New String("n"c, 125) & "#.txt"
+        Directory.CreateDirectory(Path.Combine(tree, longFolder))
+        File.WriteAllText(Path.Combine(tree, longFolder, longName), "")
         Dim dialog = Global.WindowsApplication1.My.MyProject.Forms.Dialog1
-        Dim opened As String = Nothing
+        Dim answers As New Queue(Of String)({"dir", "short#.txt"})
+        Dim opened As New List(Of String)
         Dim okAtOpen, okForLongName, okForShortName As Boolean
+        ' Each time Dialog1 is shown with a long name, it is answered from its modal loop.
         Dim answer As EventHandler =
             Sub()
-                opened = dialog.TextBox1.Text
+                If Not dialog.Visible OrElse dialog.TextBox1.Text.Length < 128 Then Return
+                opened.Add(dialog.TextBox1.Text)
                 okAtOpen = dialog.OK_Button.Enabled
                 dialog.TextBox1.Text = New String("m"c, 128)
                 okForLongName = dialog.OK_Button.Enabled
-                dialog.TextBox1.Text = "short.txt"
+                dialog.TextBox1.Text = answers.Dequeue()
                 okForShortName = dialog.OK_Button.Enabled
                 dialog.OK_Button.PerformClick()
             End Sub
-        AddHandler dialog.Shown, answer
+        AddHandler System.Windows.Forms.Application.Idle, answer
         Dim log As List(Of String)
         Try
             log = Start()
         Finally
-            RemoveHandler dialog.Shown, answer
+            RemoveHandler System.Windows.Forms.Application.Idle, answer
         End Try
 
-        Assert.Equal(longName, opened)
+        Assert.Equal({longFolder, longName}, opened)
         Assert.False(okAtOpen)
         Assert.False(okForLongName)
         Assert.True(okForShortName)
         Assert.Equal(System.Windows.Forms.DialogResult.OK, dialog.DialogResult)
-        Assert.Equal({"short.txt"}, Directory.GetFiles(tree).Select(Function(file) Path.GetFileName(file)))
-        Assert.Contains("file " & longName & " renamed to short.txt", log)
+        Assert.Equal({Path.Combine(tree, "dir", "short_.txt")}, Directory.GetFiles(tree, "*", SearchOption.AllDirectories))
+        Assert.Contains("folder " & longFolder & " renamed to dir", log)
+        Assert.Contains("file " & longName & " renamed to short#.txt", log)
     End Sub
 
     <Fact>
-    Public Sub FailedMoveLeavesBothFilesAndIsStillLogged()
-        Directory.CreateDirectory(Path.Combine(tree, "sub"))
+    Public Sub FailedMoveIsReportedAndNotLoggedAsRenamed()
+        Directory.CreateDirectory(Path.Combine(tree, "c#d"))
+        Directory.CreateDirectory(Path.Combine(tree, "c_d"))
+        File.WriteAllText(Path.Combine(tree, "c#d", "e#f.txt"), "")
         File.WriteAllText(Path.Combine(tree, "a#b.txt"), "#")
         File.WriteAllText(Path.Combine(tree, "a_b.txt"), "_")
 
@@ -131,7 +158,11 @@ Public Class Form1Tests
 
         Assert.Equal("#", File.ReadAllText(Path.Combine(tree, "a#b.txt")))
         Assert.Equal("_", File.ReadAllText(Path.Combine(tree, "a_b.txt")))
-        Assert.Contains("file a#b.txt renamed to " & tree & "/a_b.txt", log)
+        ' A folder that could not be renamed is left as it is, its contents included.
+        Assert.True(File.Exists(Path.Combine(tree, "c#d", "e#f.txt")))
+        Assert.Contains(log, Function(line) line.StartsWith("folder c#d could not be renamed: "))
+        Assert.Contains(log, Function(line) line.StartsWith("file a#b.txt could not be renamed: "))
+        Assert.DoesNotContain(log, Function(line) line.StartsWith("folder c#d renamed to ") OrElse line.StartsWith("file a#b.txt renamed to "))
         Assert.Equal("Task Finished", log.Last())
     End Sub
 
