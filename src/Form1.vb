@@ -502,13 +502,12 @@ FolderChecked:
             End If
             ''--- file starts with "."----------------------------------------------------------------------
             If sName.Chars(0) = "." Then
-                ' Tests the name before the replacements above. Only one leading character is
+                ' Tests the name before the replacements above, then re-reads it from the current
+                ' path, so the log and newName show it after them. Only one leading character is
                 ' dropped, so ".config" becomes "config".
-                newName = Path.GetFileName(file).Remove(0, 1)
-                ' Re-reads the name from the current path, so the log and newName show it after
-                ' the replacements above.
                 arr = file.Split(Path.DirectorySeparatorChar)
                 sName = arr(arr.Length - 1)
+                newName = sName.Remove(0, 1)
                 newPath = ""
                 For i = 0 To arr.Length - 2
                     newPath = newPath & arr(i) & "\"
