@@ -8,7 +8,6 @@ Public Class Form1
     ''' not to ListBox1.
     ''' </summary>
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim fileName As String = ""
         Dim Folder As New System.IO.DirectoryInfo("C:\")
 
         'get all files in folder
@@ -30,15 +29,14 @@ Public Class Form1
         Next
 
         Dim zFile As System.IO.FileInfo
-        Dim s As String
+        Dim sizeInKB As String
         For Each zFile In Files
             ' Size in KB, rounded to the nearest whole number with halves going to the even side.
             ' 1536 bytes is 1.5 and gives 2; 2560 bytes is 2.5 and also gives 2.
-            s = Math.Round(zFile.Length / 1024).ToString()
-            fileName = s
+            sizeInKB = Math.Round(zFile.Length / 1024).ToString()
             Console.WriteLine("File Name: {0}", zFile.Name)
             Console.WriteLine("File Full Name: {0}", zFile.FullName)
-            Console.WriteLine("File Size (KB): {0}", fileName)
+            Console.WriteLine("File Size (KB): {0}", sizeInKB)
             Console.WriteLine("File Extension: {0}", zFile.Extension)
         Next zFile
     End Sub
