@@ -46,7 +46,6 @@ Public Class Form1
         ' Late-bound COM object. Its MoveFile and MoveFolder raise an error when the destination
         ' already exists.
         Dim fso = CreateObject("Scripting.FileSystemObject")
-        Dim fileSys As System.IO.DirectoryInfo = My.Computer.FileSystem.GetDirectoryInfo(root)
         Dim arr() As Object
         Dim sName
         Dim folders As String
