@@ -64,7 +64,7 @@ Public Class Form1
             ' this value, even after f has changed; only a new name from Dialog1 replaces it.
             sName = arr(arr.Length - 1)
             'checks character lenght > 128 ----------------------------------------------------------------
-            If sName.ToString.Length >= 128 Then
+            If sName.Length >= 128 Then
                 ListBox1.Items.Add("folder" & sName & " is bigger than 128 characters")
                 ' Dialog1 opens with the old name filled in and OK_Button disabled. ShowDialog
                 ' blocks this loop until the dialog closes, and the new name is whatever is left
@@ -288,7 +288,7 @@ FolderChecked:
             arr = file.Split(Path.DirectorySeparatorChar)
             sName = arr(arr.Length - 1)
             'check file name length------------------------------------------------------------------------
-            If sName.ToString.Length >= 128 Then
+            If sName.Length >= 128 Then
                 ListBox1.Items.Add("file" & sName & " is bigger than 128 characters")
                 Dialog1.TextBox1.Text = sName
                 Dialog1.OK_Button.Enabled = False
