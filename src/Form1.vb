@@ -48,10 +48,10 @@ Public Class Form1
         Dim fso = CreateObject("Scripting.FileSystemObject")
         Dim arr() As Object
         Dim sName
-        Dim folders As String
+        Dim newFolderPath As String
         Dim f As String
         Dim file As String
-        Dim fname As String
+        Dim newFilePath As String
         Dim x
         Dim newName
         Dim newPath As String
@@ -72,20 +72,20 @@ Public Class Form1
                 Dialog1.TextBox1.Text = sName
                 Dialog1.OK_Button.Enabled = False
                 Dialog1.ShowDialog()
-                folders = ""
+                newFolderPath = ""
                 ' Rebuilds the parent path from every segment but the last, each followed by "\".
                 ' Adding "\" and the new name leaves a doubled separator, which the Replace below
                 ' collapses. For "C:\a\old" and new name "new": "C:\a\" & "\new" gives
                 ' "C:\a\\new", then "C:\a\new".
                 For i = 0 To arr.Length - 2
-                    folders = folders & arr(i) & "\"
+                    newFolderPath = newFolderPath & arr(i) & "\"
                 Next
-                folders &= "\" & Dialog1.TextBox1.Text
-                folders = Replace(folders, "\\", "\")
+                newFolderPath &= "\" & Dialog1.TextBox1.Text
+                newFolderPath = Replace(newFolderPath, "\\", "\")
                 ' Moving to a new name in the same parent renames the folder in place.
-                fso.MoveFolder(f, folders)
+                fso.MoveFolder(f, newFolderPath)
                 ListBox1.Items.Add("folder " & sName & " renamed to " & Dialog1.TextBox1.Text)
-                f = folders
+                f = newFolderPath
                 sName = Dialog1.TextBox1.Text
                 ListBox1.Items.Add(" ")
                 ListBox1.Items.Add("---------------")
@@ -293,17 +293,17 @@ FolderChecked:
                 Dialog1.TextBox1.Text = sName
                 Dialog1.OK_Button.Enabled = False
                 Dialog1.ShowDialog()
-                fname = ""
+                newFilePath = ""
                 For i = 0 To arr.Length - 2
-                    fname = fname & arr(i) & "\"
+                    newFilePath = newFilePath & arr(i) & "\"
                 Next
                 ' Same doubled-separator collapse as for folders: "C:\a\" & "\new.txt" becomes
                 ' "C:\a\new.txt".
-                fname = fname & "\" & Dialog1.TextBox1.Text
-                fname = Replace(fname, "\\", "\")
-                fso.MoveFile(file, fname)
+                newFilePath = newFilePath & "\" & Dialog1.TextBox1.Text
+                newFilePath = Replace(newFilePath, "\\", "\")
+                fso.MoveFile(file, newFilePath)
                 ListBox1.Items.Add("file " & sName & " renamed to " & Dialog1.TextBox1.Text)
-                file = fname
+                file = newFilePath
                 sName = Dialog1.TextBox1.Text
                 ListBox1.Items.Add(" ")
                 ListBox1.Items.Add("---------------")
